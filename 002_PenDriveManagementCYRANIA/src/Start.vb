@@ -13,21 +13,28 @@ Public Module Start
     Public Sub Main(ByVal args() As String)
         Application.EnableVisualStyles()
         If Not ConnectDatabase() Then Call New DBServer().ShowDialog()
-        Select Case String.Join(" ", args).ToLower
+        Dim frm As Form = OpenForm(String.Join(" ", args).ToLower)
+        If frm IsNot Nothing Then Application.Run(frm)
+    End Sub
+
+    ''' <summary>The form the arguments choose, as the start shows it.</summary>
+    Public Function OpenForm(ByVal job As String) As Form
+        Select Case job
             Case ""
-                Application.Run(New Form1)
+                Return New Form1
             Case "download"
                 Dim frm As New Download_User
                 CurPanel = New StatusPanel
                 frm.Controls.Add(CurPanel)
                 frm.Height += CurPanel.Height
-                Application.Run(frm)
+                Return frm
             Case "bw"
-                Application.Run(New PenDriveManagementBW.Form1)
+                Return New PenDriveManagementBW.Form1
             Case "bw download"
-                Application.Run(New PenDriveManagementBW.Download)
+                Return New PenDriveManagementBW.Download
         End Select
-    End Sub
+        Return Nothing
+    End Function
 
     ''' <summary>Opens DB with the saved settings; on failure shows why and returns False.</summary>
     Public Function ConnectDatabase() As Boolean
