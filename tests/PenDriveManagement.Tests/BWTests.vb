@@ -18,7 +18,7 @@ Public Class BWTests
         grid(2, 2).Value = True
 
         Dim file As String = NewFile("user.dat")
-        Assert.Equal({"Upload Succesfully"}, Answering(Sub() Handle(frm, "btUpload_Click"), file, "Ok"))
+        Assert.Equal({"Upload Succesfully"}, Answering(Sub() Handle(frm, "btUpload_Click"), file, "OkClick"))
 
         Dim data() As Byte = IO.File.ReadAllBytes(file)
         Assert.Equal(28, data.Length)
@@ -35,7 +35,7 @@ Public Class BWTests
         Dim file As String = NewFile("user.dat")
         Dim upload As Form = Shown("bw")
         Handle(upload, "lblSSel_Click")
-        Answering(Sub() Handle(upload, "btUpload_Click"), file, "Ok")
+        Answering(Sub() Handle(upload, "btUpload_Click"), file, "OkClick")
         upload.Dispose()
         ' Alice's row is no longer live, so saving her inserts a new one; Bob's is updated.
         Exec("update combo set del=1 where rollno=1; update combo set empname='Robert' where rollno=2")
@@ -49,7 +49,7 @@ Public Class BWTests
         Assert.Equal({"11", "22"}, Column(grid, 5))
 
         Handle(frm, "lblSSel_Click")
-        Assert.Equal({"Terminal data added successfully!!!"}, Answering(Sub() Handle(frm, "btSave_Click"), "Ok"))
+        Assert.Equal({"Terminal data added successfully!!!"}, Answering(Sub() Handle(frm, "btSave_Click"), "OkClick"))
         Assert.Equal({"1 Alice 11 1 0", "1 Alice 11 0 1", "2 Bob 22 0 1"}, Rows("select rollno,empname,password,del,status from combo where rollno<3 order by rollno,del desc"))
         frm.Dispose()
     End Sub
@@ -62,11 +62,11 @@ Public Class BWTests
                                    "    1" & vbTab & "2026-12-01 17:00:00" & vbTab & "7" & vbTab & "1" & vbTab & "15" & vbTab & "0" & vbCrLf)
         Dim frm As Form = Shown("bw download")
         Part(frm, "rbLog").Checked = True
-        Assert.Equal({"Log Downloaded Successfully"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "Ok"))
+        Assert.Equal({"Log Downloaded Successfully"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick"))
         Assert.Equal({"1 2026-12-01 08:00:00 1 1 1", "1 2026-12-01 17:00:00 2 15 1"}, Rows("select userid,date_format(sldate,'%Y-%m-%d %T'),stype,v_mode,devid from ShiftLog order by sldate"))
         Assert.Equal("2 New Records Downloaded", Part(frm, "lblDownSts").Text)
 
-        Answering(Sub() Handle(frm, "btDown_Click"), file, "Ok")
+        Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick")
         Assert.Equal(2, Rows("select * from ShiftLog").Count)
         Assert.Equal("No More New Records", Part(frm, "lblDownSts").Text)
         frm.Dispose()

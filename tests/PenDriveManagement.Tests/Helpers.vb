@@ -68,8 +68,9 @@ Public Module Helpers
 
     ''' <summary>
     ''' Runs action, answering each modal dialog it opens with the next answer: a file dialog takes
-    ''' a path, a message box the name of a button (Ok, Yes, No). Returns the message boxes' texts;
-    ''' a dialog with no answer left is cancelled and said as "unexpected".
+    ''' a path, a message box or form the name of its handler to run (OkClick, NoClick,
+    ''' btConnect_Click). Returns the message boxes' texts; a dialog with no answer left is
+    ''' cancelled and said as "unexpected".
     ''' </summary>
     Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim said As New List(Of String)
@@ -103,8 +104,9 @@ Public Module Helpers
             Part(dialog, "fileNameComboBox").Text = answer
             Part(dialog, "openSaveButton").PerformClick()
         Else
-            said.Add(CStr(Part(box, "msgbox_text")))
-            box.GetType.GetMethod(answer & "Click", Hidden).Invoke(box, New Object() {box, EventArgs.Empty})
+            Dim text As FieldInfo = box.GetType.GetField("msgbox_text", Hidden)
+            If text IsNot Nothing Then said.Add(CStr(text.GetValue(box)))
+            Handle(box, answer)
         End If
     End Sub
 
