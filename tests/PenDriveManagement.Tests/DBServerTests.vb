@@ -48,6 +48,9 @@ Public Class DBServerTests
             Assert.Equal("zendanor_finger", key.GetValue("DATABASE"))
             Assert.Equal("localhost", key.GetValue("SERVER"))
         End Using
+        ' What was saved connects the next start.
+        CType(GetType(DBServer).Assembly.GetType("PenDriveManagementCYRANIA.My.MySettings").GetField("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reload()
+        Assert.Empty(Answering(Sub() Assert.True(ConnectDatabase())))
         frm.Hide()
     End Sub
 

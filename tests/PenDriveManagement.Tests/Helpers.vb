@@ -16,7 +16,7 @@ Public Module Helpers
     ''' name, 4 deleted, 5 with rec 2; terminal 7 (did 1) live, terminal 8 (did 2) deleted.
     ''' </summary>
     Public Sub Reset()
-        Assert.True(ConnectDatabase())
+        Assert.Empty(Answering(Sub() Assert.True(ConnectDatabase())))
         Exec("truncate combo; truncate dev_info; truncate ShiftLog;" & _
              "insert into combo (rollno,empname,password,del,rec) values (1,'Alice','11',0,0),(2,'Bob','22',0,0),(3,'','',0,0),(4,'Gone','44',1,0),(5,'Old','55',0,2);" & _
              "insert into dev_info (Mno,del) values (7,0),(8,1)")

@@ -8,6 +8,14 @@ Namespace My
 
         Public Shared ReadOnly [Default] As MySettings = CType(Synchronized(New MySettings), MySettings)
 
+        ' Mono saves a setting still at its default as an empty value, so each is set to itself first.
+        Public Overrides Sub Save()
+            For Each value As SettingsPropertyValue In PropertyValues
+                value.PropertyValue = value.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
+
         <UserScopedSetting(), DefaultSettingValue("localhost")> _
         Public Property SERVER() As String
             Get
