@@ -282,7 +282,7 @@ Public Class Download
                     lvAttLog.Items(i).SubItems(2).Text = dR("did")
                 Else
                     dR.Close()
-                    Continue For
+                    GoTo SendBatch
                 End If
                 dR.Close()
 
@@ -290,7 +290,7 @@ Public Class Download
                 ' names carry the row index so they stay unique within one statement. If
                 ' _Max_Split_Cnt is 100, i = 0 starts a statement, i = 99 sends it, and i = 100
                 ' starts the next.
-                If ((i + 1) Mod _Max_Split_Cnt) = 1 Then
+                If logParams.Count = 0 Then
                     ' stype is 1 when the status text is 0 or not numeric (Val returns 0),
                     ' otherwise 2. It is computed here, so it is inlined instead of passed as a
                     ' parameter.
@@ -303,7 +303,8 @@ Public Class Download
                 logParams.Add(New MySql.Data.MySqlClient.MySqlParameter("@vm" & i, lvAttLog.Items(i).SubItems(4).Text))
                 logParams.Add(New MySql.Data.MySqlClient.MySqlParameter("@dev" & i, lvAttLog.Items(i).SubItems(2).Text))
 
-                If i = lvAttLog.Items.Count - 1 Or ((i + 1) Mod _Max_Split_Cnt) = 0 Then
+SendBatch:
+                If logParams.Count > 0 And (i = lvAttLog.Items.Count - 1 Or ((i + 1) Mod _Max_Split_Cnt) = 0) Then
 
                     ' Rows that collide with an existing unique key keep their stored values
                     ' instead of failing the batch, so reading the same log file again adds only

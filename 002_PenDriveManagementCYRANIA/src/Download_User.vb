@@ -193,7 +193,7 @@ Public Class Download_User
                         lvSSRAttLog.Items(i).SubItems.Item(2).Text = dR("did")
                     Else
                         dR.Close()
-                        Continue For
+                        GoTo SendBatch
                     End If
                     dR.Close()
 
@@ -201,7 +201,7 @@ Public Class Download_User
                     ' when i Mod _Max_Split_Cnt = 1 and is sent when i Mod _Max_Split_Cnt = 0 or
                     ' at the last row. With a split count of 100, rows 1 to 100 form one statement
                     ' and rows 101 to 200 the next.
-                    If i Mod _Max_Split_Cnt = 1 Then
+                    If logParams.Count = 0 Then
                         logParams.Clear()
                         ' stype is written as a literal: status 0 becomes 1, and any other value
                         ' becomes 2.
@@ -218,7 +218,8 @@ Public Class Download_User
                     logParams.Add(New MySql.Data.MySqlClient.MySqlParameter("@vm" & i, lvSSRAttLog.Items(i).SubItems.Item(4).Text))
                     logParams.Add(New MySql.Data.MySqlClient.MySqlParameter("@dev" & i, lvSSRAttLog.Items(i).SubItems.Item(2).Text))
 
-                    If i = (lvSSRAttLog.Items.Count - 1) Or i Mod _Max_Split_Cnt = 0 Then
+SendBatch:
+                    If logParams.Count > 0 And (i = (lvSSRAttLog.Items.Count - 1) Or i Mod _Max_Split_Cnt = 0) Then
                         ' Punches already stored hit the duplicate key and change nothing, so
                         ' reloading the same file does not fail.
                         _TQry = _TQry & " ON DUPLICATE KEY UPDATE userid = VALUES(userid)"
@@ -229,6 +230,7 @@ Public Class Download_User
                             CurPanel.ProgressbarShow = False
                             Return
                         End If
+                        logParams.Clear()
                     End If
 
                 Next

@@ -55,8 +55,8 @@ Public Class CyraniaTests
         Dim file As String = NewFile("1_attlog.dat")
         IO.File.WriteAllText(file, "    9" & vbTab & "2026-12-01 07:00:00" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & _
                                    "    1" & vbTab & "2026-12-01 08:00:00" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & _
-                                   "    2" & vbTab & "2026-12-01 08:05:00" & vbTab & "8" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & _
-                                   "    1" & vbTab & "2026-12-01 17:00:00" & vbTab & "7" & vbTab & "1" & vbTab & "15" & vbTab & "0" & vbCrLf)
+                                   "    1" & vbTab & "2026-12-01 17:00:00" & vbTab & "7" & vbTab & "1" & vbTab & "15" & vbTab & "0" & vbCrLf & _
+                                   "    2" & vbTab & "2026-12-01 08:05:00" & vbTab & "8" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf)
         Dim frm As Form = Shown("download")
         Part(frm, "rbLog").Checked = True
         Assert.Equal({"Log Downloaded Successfully"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick"))
