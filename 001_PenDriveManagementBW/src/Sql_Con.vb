@@ -32,7 +32,8 @@ Public Module Sql_Con
     ''' Runs _Qry on DB with _Params. A table handed in (or SqlDataAdapter) is filled anew; otherwise
     ''' a statement that returns rows hands its open reader back in _Reader, and one that returns
     ''' none is done when this returns. The command comes back in _Cmd, so that a procedure's
-    ''' output parameters can be read. On an error it shows why and returns False.
+    ''' output parameters can be read; callers pass 0 for _Reserved. On an error it shows why and
+    ''' returns False.
     ''' </summary>
     Public Function ExecuteQuery(ByVal _Qry As String, Optional ByVal _Type As Interop.TimeMachine.Data.SqlType = Interop.TimeMachine.Data.SqlType.Text, _
                                  Optional ByVal _Params() As MySqlParameter = Nothing, Optional ByRef _Cmd As MySqlCommand = Nothing, _
