@@ -32,17 +32,7 @@ Public Class BWTests
 
     <Fact>
     Public Sub DownloadReadsUploadedUsersAndSavesThemToCombo()
-        Dim file As String = NewFile("user.dat")
-        Dim upload As Form = Shown("bw")
-        Handle(upload, "lblSSel_Click")
-        Answering(Sub() Handle(upload, "btUpload_Click"), file, "OkClick")
-        upload.Dispose()
-        ' Alice's row is no longer live, so saving her inserts a new one; Bob's is updated.
-        Exec("update combo set del=1 where rollno=1; update combo set empname='Robert' where rollno=2")
-
-        Dim frm As Form = Shown("bw download")
-        Part(frm, "rbEmployee").Checked = True
-        Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
+        Dim frm As Form = DownloadedUpload("bw", "bw download")
         Dim grid As DataGridView = Part(frm, "dgTerminal")
         Assert.Equal({"1", "2"}, Column(grid, 0))
         Assert.Equal({"Alice", "Bob"}, Column(grid, 1))

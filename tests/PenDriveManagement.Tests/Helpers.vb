@@ -40,6 +40,24 @@ Public Module Helpers
         Return frm
     End Function
 
+    ''' <summary>
+    ''' Writes user.dat with the upload form (every unlocked employee ticked), takes Alice's row out
+    ''' of use and renames Bob, then reads the file into the download form, which it returns.
+    ''' </summary>
+    Public Function DownloadedUpload(ByVal upload As String, ByVal download As String) As Form
+        Dim file As String = NewFile("user.dat")
+        Dim frm As Form = Shown(upload)
+        Handle(frm, "lblSSel_Click")
+        Answering(Sub() Handle(frm, "btUpload_Click"), file, "OkClick")
+        frm.Dispose()
+        ' Saving Alice then inserts a new row; Bob's is updated.
+        Exec("update combo set del=1 where rollno=1; update combo set empname='Robert' where rollno=2")
+        frm = Shown(download)
+        Part(frm, "rbEmployee").Checked = True
+        Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
+        Return frm
+    End Function
+
     ''' <summary>A form's control or field, by name.</summary>
     Public Function Part(ByVal owner As Object, ByVal name As String) As Object
         Dim t As Type = owner.GetType
