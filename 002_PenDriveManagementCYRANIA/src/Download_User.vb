@@ -198,11 +198,10 @@ Public Class Download_User
                     dR.Close()
 
                     ' Rows are grouped into multi-row INSERT statements. A new statement starts
-                    ' when i Mod _Max_Split_Cnt = 1 and is sent when i Mod _Max_Split_Cnt = 0 or
+                    ' when no row is pending and is sent when i Mod _Max_Split_Cnt = 0 or
                     ' at the last row. With a split count of 100, rows 1 to 100 form one statement
                     ' and rows 101 to 200 the next.
                     If logParams.Count = 0 Then
-                        logParams.Clear()
                         ' stype is written as a literal: status 0 becomes 1, and any other value
                         ' becomes 2.
                         _TQry = "Insert into ShiftLog (userid,sldate,stype,v_mode,devid) values (@uid" & i & ",@dt" & i & "," & _
