@@ -7,25 +7,12 @@ Public Class CyraniaTests
 
     <Fact>
     Public Sub UploadWritesTickedEmployeesAs72ByteRecords()
-        Dim frm As Form = Shown("")
-        Dim grid As DataGridView = Part(frm, "dgTerminal")
-        Assert.Equal({"3", "1", "2"}, Column(grid, 0))
-        Handle(frm, "lblSSel_Click")
-        Assert.Equal({False, True, True}, Enumerable.Range(0, 3).Select(Function(r) CBool(grid(2, r).Value)).ToArray)
-        Handle(frm, "lblSClr_Click")
-        Assert.Equal({False, False, False}, Enumerable.Range(0, 3).Select(Function(r) CBool(grid(2, r).Value)).ToArray)
-        grid(2, 2).Value = True
-
-        Dim file As String = NewFile("user.dat")
-        Assert.Equal({"Uploaded Successfully"}, Answering(Sub() Handle(frm, "btUpload_Click"), file, "OkClick"))
-
-        Dim data() As Byte = IO.File.ReadAllBytes(file)
+        Dim data() As Byte = UploadOnlyBob("", "Uploaded Successfully")
         Assert.Equal(72, data.Length)
         Assert.Equal(2, BitConverter.ToUInt16(data, 0))
         Assert.Equal("Bob", Encoding.Default.GetString(data, 11, 24).TrimEnd(ControlChars.NullChar))
         Assert.Equal(1, data(39))
         Assert.Equal("2", Encoding.Default.GetString(data, 48, 24).TrimEnd(ControlChars.NullChar))
-        frm.Dispose()
     End Sub
 
     <Fact>
@@ -42,28 +29,8 @@ Public Class CyraniaTests
     End Sub
 
     <Fact>
-    Public Sub LogDownloadStoresPunchesFromTheSecondLineOnce()
-        Dim file As String = NewFile("1_attlog.dat")
-        IO.File.WriteAllText(file, "    9" & vbTab & "2026-12-01 07:00:00" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & _
-                                   "    1" & vbTab & "2026-12-01 08:00:00" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & _
-                                   "    1" & vbTab & "2026-12-01 17:00:00" & vbTab & "7" & vbTab & "1" & vbTab & "15" & vbTab & "0" & vbCrLf & _
-                                   "    2" & vbTab & "2026-12-01 08:05:00" & vbTab & "8" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf)
-        Dim frm As Form = Shown("download")
-        Part(frm, "rbLog").Checked = True
-        Assert.Equal({"Log Downloaded Successfully"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick"))
-        Assert.Equal({"1 2026-12-01 08:00:00 1 1 1", "1 2026-12-01 17:00:00 2 15 1"}, Rows("select userid,date_format(sldate,'%Y-%m-%d %T'),stype,v_mode,devid from ShiftLog order by sldate"))
-        Assert.Equal("2 New Records Downloaded", Part(frm, "lblDownSts").Text)
-
-        Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick")
-        Assert.Equal(2, Rows("select * from ShiftLog").Count)
-        Assert.Equal("No More New Records", Part(frm, "lblDownSts").Text)
-        frm.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub FailedLogSaveIsShownOnTheStatusPanel()
-        Dim file As String = NewFile("1_attlog.dat")
-        IO.File.WriteAllText(file, "    9" & vbTab & "2026-12-01 07:00:00" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf & "    1" & vbTab & "not a time" & vbTab & "7" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf)
+        Dim file As String = AttLog("    9|2026-12-01 07:00:00|7|0|1|0", "    1|not a time|7|0|1|0")
         Dim frm As Form = Shown("download")
         Part(frm, "rbLog").Checked = True
         Dim said As List(Of String) = Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick")
@@ -76,20 +43,45 @@ Public Class CyraniaTests
 
 End Class
 
-''' <summary>Files whose length is not a whole number of records, refused by both download forms.</summary>
-Public Class DownloadRefusalTests
+''' <summary>What both download forms do alike, each with its own code.</summary>
+Public Class DownloadTests
+
+    Public Sub New()
+        Reset()
+    End Sub
 
     <Theory>
     <InlineData("bw download", 29)>
     <InlineData("download", 73)>
     Public Sub UserFileOfWrongLengthIsRefused(ByVal job As String, ByVal length As Integer)
-        Reset()
         Dim file As String = NewFile("user.dat")
         IO.File.WriteAllBytes(file, New Byte(length - 1) {})
         Dim frm As Form = Shown(job)
         Part(frm, "rbEmployee").Checked = True
         Assert.Equal({"Data Error!Please check whether you have chosen the right file!"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick"))
         Assert.Equal(0, CType(Part(frm, "dgTerminal"), DataGridView).RowCount)
+        frm.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Punches of terminal 7 are stored once; those of the deleted terminal 8, one of them last in
+    ''' the file, are left out. The colour form starts at the second line, so its first is skipped.
+    ''' </summary>
+    <Theory>
+    <InlineData("bw download", "    1|2026-12-01 08:00:00|7|0|1|0")>
+    <InlineData("download", "    9|2026-12-01 07:00:00|7|0|1|0")>
+    Public Sub LogDownloadStoresPunchesOfKnownTerminalsOnce(ByVal job As String, ByVal firstLine As String)
+        Dim file As String = AttLog(firstLine, "    1|2026-12-01 08:00:00|7|0|1|0", "    2|2026-12-01 08:05:00|8|0|1|0",
+                                    "    1|2026-12-01 17:00:00|7|1|15|0", "    2|2026-12-01 08:05:00|8|0|1|0")
+        Dim frm As Form = Shown(job)
+        Part(frm, "rbLog").Checked = True
+        Assert.Equal({"Log Downloaded Successfully"}, Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick"))
+        Assert.Equal({"1 2026-12-01 08:00:00 1 1 1", "1 2026-12-01 17:00:00 2 15 1"}, Rows("select userid,date_format(sldate,'%Y-%m-%d %T'),stype,v_mode,devid from ShiftLog order by sldate"))
+        Assert.Equal("2 New Records Downloaded", Part(frm, "lblDownSts").Text)
+
+        Answering(Sub() Handle(frm, "btDown_Click"), file, "OkClick")
+        Assert.Equal(2, Rows("select * from ShiftLog").Count)
+        Assert.Equal("No More New Records", Part(frm, "lblDownSts").Text)
         frm.Dispose()
     End Sub
 

@@ -41,6 +41,32 @@ Public Module Helpers
     End Function
 
     ''' <summary>
+    ''' Checks the upload form's list (deleted and rec 2 rows left out, the nameless row locked
+    ''' against Select All; Clear All), ticks Bob alone and uploads; returns the file written.
+    ''' </summary>
+    Public Function UploadOnlyBob(ByVal job As String, ByVal message As String) As Byte()
+        Dim frm As Form = Shown(job)
+        Dim grid As DataGridView = Part(frm, "dgTerminal")
+        Assert.Equal({"3", "1", "2"}, Column(grid, 0))
+        Handle(frm, "lblSSel_Click")
+        Assert.Equal({False, True, True}, Enumerable.Range(0, 3).Select(Function(r) CBool(grid(2, r).Value)).ToArray)
+        Handle(frm, "lblSClr_Click")
+        Assert.Equal({False, False, False}, Enumerable.Range(0, 3).Select(Function(r) CBool(grid(2, r).Value)).ToArray)
+        grid(2, 2).Value = True
+        Dim file As String = NewFile("user.dat")
+        Assert.Equal({message}, Answering(Sub() Handle(frm, "btUpload_Click"), file, "OkClick"))
+        frm.Dispose()
+        Return IO.File.ReadAllBytes(file)
+    End Function
+
+    ''' <summary>A new 1_attlog.dat of these lines, their fields parted by "|".</summary>
+    Public Function AttLog(ByVal ParamArray lines() As String) As String
+        Dim file As String = NewFile("1_attlog.dat")
+        IO.File.WriteAllText(file, String.Concat(lines.Select(Function(l) l.Replace("|", vbTab) & vbCrLf)))
+        Return file
+    End Function
+
+    ''' <summary>
     ''' Writes user.dat with the upload form (every unlocked employee ticked), takes Alice's row out
     ''' of use and renames Bob, then reads the file into the download form, which it returns.
     ''' </summary>
