@@ -188,6 +188,8 @@ Public Class Download
                         dgTerminal.Refresh()
                         usbuffer = Nothing
                     Next
+                    ' The cell already in edit mode shows what it held before the rows were filled.
+                    dgTerminal.RefreshEdit()
                     gpOptions.Enabled = True
                     gpDownload.Enabled = True
                     btSave.Enabled = True

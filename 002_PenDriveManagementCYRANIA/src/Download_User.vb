@@ -90,6 +90,8 @@ Public Class Download_User
                     Erase byteSSRDat
 
                 Next
+                ' The cell already in edit mode shows what it held before the rows were filled.
+                dgTerminal.RefreshEdit()
                 ' Options and Save are enabled only after a user file is read, since Save works
                 ' from the grid rows.
                 gpOptions.Enabled = True

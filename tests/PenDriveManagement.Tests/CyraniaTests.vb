@@ -17,13 +17,17 @@ Public Class CyraniaTests
 
     <Fact>
     Public Sub DownloadReadsUploadedUsersAndSavesThemToCombo()
-        Dim frm As Form = DownloadedUpload("", "download")
+        Dim file As String = NewFile("user.dat")
+        Dim frm As Form = DownloadedUpload("", "download", file)
         Dim grid As DataGridView = Part(frm, "dgTerminal")
         Assert.Equal({"1", "2"}, Column(grid, 0))
         Assert.Equal({"Alice", "Bob"}, Column(grid, 1))
 
-        Handle(frm, "lblSSel_Click")
-        Assert.Equal({"Terminal data added successfully!!!"}, Answering(Sub() Handle(frm, "btSave_Click"), "OkClick"))
+        ' Bob, ticked alone, is updated; read again, Alice is inserted.
+        SaveTicked(frm, 1)
+        Assert.Equal({"1 Alice 1 0", "2 Bob 0 1"}, Rows("select rollno,empname,del,status from combo where rollno<3 order by rollno,del desc"))
+        Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
+        SaveTicked(frm, 0)
         Assert.Equal({"1 Alice 1 0", "1 Alice 0 1", "2 Bob 0 1"}, Rows("select rollno,empname,del,status from combo where rollno<3 order by rollno,del desc"))
         frm.Dispose()
     End Sub

@@ -67,11 +67,10 @@ Public Module Helpers
     End Function
 
     ''' <summary>
-    ''' Writes user.dat with the upload form (every unlocked employee ticked), takes Alice's row out
-    ''' of use and renames Bob, then reads the file into the download form, which it returns.
+    ''' Writes file with the upload form (every unlocked employee ticked), takes Alice's row out of
+    ''' use and renames Bob, then reads the file into the download form, which it returns.
     ''' </summary>
-    Public Function DownloadedUpload(ByVal upload As String, ByVal download As String) As Form
-        Dim file As String = NewFile("user.dat")
+    Public Function DownloadedUpload(ByVal upload As String, ByVal download As String, ByVal file As String) As Form
         Dim frm As Form = Shown(upload)
         Handle(frm, "lblSSel_Click")
         Answering(Sub() Handle(frm, "btUpload_Click"), file, "OkClick")
@@ -83,6 +82,19 @@ Public Module Helpers
         Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
         Return frm
     End Function
+
+    ''' <summary>
+    ''' Ticks a row's Select box as a click does (its cell made current, changed through the edit state,
+    ''' then left for the other row) and saves.
+    ''' </summary>
+    Public Sub SaveTicked(ByVal frm As Form, ByVal row As Integer)
+        Dim grid As DataGridView = Part(frm, "dgTerminal")
+        grid.CurrentCell = grid(2, row)
+        CType(grid(2, row), IDataGridViewEditingCell).EditingCellFormattedValue = True
+        grid.NotifyCurrentCellDirty(True)
+        grid.CurrentCell = grid(0, 1 - row)
+        Assert.Equal({"Terminal data added successfully!!!"}, Answering(Sub() Handle(frm, "btSave_Click"), "OkClick"))
+    End Sub
 
     ''' <summary>A form's control or field, by name.</summary>
     Public Function Part(ByVal owner As Object, ByVal name As String) As Object
