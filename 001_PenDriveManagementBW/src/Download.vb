@@ -72,7 +72,7 @@ Public Class Download
                                 New MySql.Data.MySqlClient.MySqlParameter("@privilege", dgTerminal(4, i).Value),
                                 New MySql.Data.MySqlClient.MySqlParameter("@rollno", dgTerminal(0, i).Value)}
 
-                            If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.StoredProcedure, updParams, Nothing, Nothing, Nothing, 0) Then
+                            If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.Text, updParams, Nothing, Nothing, Nothing, 0) Then
                                 MsgBox("Failed to save Terminal data!!!", MsgBoxStyle.Exclamation, Me.Text)
                                 dgTerminal.Focus()
                                 Return
@@ -88,7 +88,7 @@ Public Class Download
                                 New MySql.Data.MySqlClient.MySqlParameter("@password", dgTerminal(5, i).Value),
                                 New MySql.Data.MySqlClient.MySqlParameter("@privilege", dgTerminal(4, i).Value)}
 
-                            If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.StoredProcedure, insParams, Nothing, Nothing, Nothing, 0) Then
+                            If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.Text, insParams, Nothing, Nothing, Nothing, 0) Then
                                 MsgBox("Failed to save Terminal data!!!", MsgBoxStyle.Exclamation, Me.Text)
                                 dgTerminal.Focus()
                                 Return
@@ -312,7 +312,7 @@ SendBatch:
                     ' instead of failing the batch, so reading the same log file again adds only
                     ' new entries.
                     _TQry = _TQry & " ON DUPLICATE KEY UPDATE userid = VALUES(userid)"
-                    If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.StoredProcedure, logParams.ToArray(), Nothing, Nothing, Nothing, 0) Then
+                    If Not Sql_Con.ExecuteQuery(_TQry, Interop.TimeMachine.Data.SqlType.Text, logParams.ToArray(), Nothing, Nothing, Nothing, 0) Then
                         MsgBox("Log Save Failed!!!", MsgBoxStyle.OkOnly)
                         Return
                     End If

@@ -41,9 +41,7 @@ Public Module Sql_Con
                                  Optional ByVal _Reserved As Integer = 0) As Boolean
         Try
             _Cmd = New MySqlCommand(_Qry, DB)
-            ' A procedure comes by its name alone; a whole statement passed as StoredProcedure runs
-            ' as text.
-            If _Type = Interop.TimeMachine.Data.SqlType.StoredProcedure And Not _Qry.Contains(" ") Then _Cmd.CommandType = CommandType.StoredProcedure
+            If _Type = Interop.TimeMachine.Data.SqlType.StoredProcedure Then _Cmd.CommandType = CommandType.StoredProcedure
             If _Params IsNot Nothing Then _Cmd.Parameters.AddRange(_Params)
             If _Type = Interop.TimeMachine.Data.SqlType.SqlDataAdapter Or _Table IsNot Nothing Then
                 _Table = New DataTable
