@@ -34,10 +34,10 @@ Public Class Form1
                     Dim strStuff(7) As Byte
 
                     ' Encoding.Default is the system ANSI code page, so the byte length depends on
-                    ' the machine's locale. Column 1 is Name, 3 is Image and 0 is Emp_No,
+                    ' the machine's locale. Column 1 is Name, 5 is Pass and 0 is Emp_No,
                     ' following the layout built in LoadUsr.
                     strPin = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(1, iRow).Value)
-                    strPin2 = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(3, iRow).Value)
+                    strPin2 = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(5, iRow).Value)
                     strCardNo = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(0, iRow).Value)
                     ' This copies nothing, so strStuff_old stays all zero bytes.
                     strStuff = System.Text.Encoding.Default.GetBytes("")

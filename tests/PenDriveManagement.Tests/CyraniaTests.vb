@@ -7,9 +7,11 @@ Public Class CyraniaTests
 
     <Fact>
     Public Sub UploadWritesTickedEmployeesAs72ByteRecords()
+        Exec("update combo set finger='FP' where rollno=2")
         Dim data() As Byte = UploadOnlyBob("", "Uploaded Successfully")
         Assert.Equal(72, data.Length)
         Assert.Equal(2, BitConverter.ToUInt16(data, 0))
+        Assert.Equal("22", Encoding.Default.GetString(data, 3, 8).TrimEnd(ControlChars.NullChar))
         Assert.Equal("Bob", Encoding.Default.GetString(data, 11, 24).TrimEnd(ControlChars.NullChar))
         Assert.Equal(1, data(39))
         Assert.Equal("2", Encoding.Default.GetString(data, 48, 24).TrimEnd(ControlChars.NullChar))
