@@ -79,7 +79,7 @@ Public Class Download_User
                         .Item(4, .RowCount - 1).Value = dwInfo1
 
                         'assign password
-                        .Item(5, .RowCount - 1).Value = IIf(sPassword <> "", "", sPassword)
+                        .Item(5, .RowCount - 1).Value = IIf(sPassword <> "", sPassword, "")
 
                         'assign empsts
                         .Item(6, .RowCount - 1).Value = 1
