@@ -30,7 +30,7 @@ Partial Public Class Form1
                     rpass = Encoding.Default.GetBytes(0)
 
                     ' The copies pad each value with zero bytes to 24 or 8 bytes. A longer value
-                    ' makes Array.Copy throw, which shows the message and stops the list there.
+                    ' makes Array.Copy throw, which shows the message and stops the upload.
                     Array.Copy(tempname, 0, tempcard, 0, tempname.Length)
                     Array.Copy(pwd, 0, privilege, 0, pwd.Length)
                     Array.Copy(temppass, 0, tempflid, 0, temppass.Length)
@@ -204,7 +204,7 @@ Partial Public Class Form1
 
         ' Clearing first stops users listed by an earlier click from being written twice.
         lvUser.Items.Clear()
-        LoadList()
+        If Not LoadList() Then Exit Sub
         count = lvUser.Items.Count
         ' The file is exactly 28 bytes per ticked user, with user n at offset n * 28; three users
         ' give 84 bytes at offsets 0, 28 and 56. With no user ticked the array is empty and an

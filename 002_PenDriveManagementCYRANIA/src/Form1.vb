@@ -22,7 +22,7 @@ Public Class Form1
                 If dgTerminal.Item(2, iRow).Value = True Then
                     ' These buffers are 66 and 8 bytes long. If an encoded value is longer,
                     ' Array.Copy throws, the Catch below shows the message and returns False, and
-                    ' rows added before that stay in the list.
+                    ' nothing is written.
                     Dim strPin_old(65) As Byte
                     Dim strPin(65) As Byte
                     Dim strPin2_old(7) As Byte
@@ -78,7 +78,7 @@ Public Class Form1
         SaveFileDialog1.FileName = "user.dat"
         ' Clear first so that repeated clicks do not append the same rows again.
         lvSSRUser.Items.Clear()
-        LoadList()
+        If Not LoadList() Then Return
         Dim iTotalCount As Integer = lvSSRUser.Items.Count
         ' Each record takes 72 bytes at offset i*72, so 3 rows give 216 bytes. With no rows ticked
         ' the array is empty and a zero-length file is written.

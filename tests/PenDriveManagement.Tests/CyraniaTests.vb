@@ -93,3 +93,26 @@ Public Class DownloadTests
     End Sub
 
 End Class
+
+''' <summary>What both upload forms do alike, each with its own code.</summary>
+Public Class UploadTests
+
+    Public Sub New()
+        Reset()
+    End Sub
+
+    ''' <summary>A ticked password too long for its field shows why and writes no file.</summary>
+    <Theory>
+    <InlineData("bw")>
+    <InlineData("")>
+    Public Sub TooLongPasswordStopsTheUpload(ByVal job As String)
+        Exec("update combo set password='123456789' where rollno=2")
+        Dim frm As Form = Shown(job)
+        Handle(frm, "lblSSel_Click")
+        Dim said As List(Of String) = Answering(Sub() Handle(frm, "btUpload_Click"), "OkClick")
+        Assert.Single(said)
+        Assert.StartsWith("Destination array", said(0))
+        frm.Dispose()
+    End Sub
+
+End Class
