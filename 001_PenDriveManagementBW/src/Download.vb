@@ -145,6 +145,7 @@ Public Class Download
                 Dim fs As New System.IO.FileStream(OpenFileDialog1.FileName, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read)
                 Dim filedata As Byte() = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
                 Dim filelen As Integer = Convert.ToInt32(fs.Length)
+                fs.Close()
                 ' user.dat holds fixed 28-byte records, so a length that is not a multiple of 28
                 ' is rejected before any row is parsed. Example: 280 bytes gives 10 users, and 290
                 ' bytes is refused.
@@ -194,8 +195,6 @@ Public Class Download
                     gpDownload.Enabled = True
                     btSave.Enabled = True
                     lblDownSts.Visible = False
-
-                    fs.Close()
                 End If
             Else
                 Exit Sub
@@ -238,6 +237,7 @@ Public Class Download
             Dim fs As New System.IO.FileStream(OpenFileDialog1.FileName, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read)
             Dim filedata As Byte() = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
             Dim filelen As Integer = Convert.ToInt32(fs.Length)
+            fs.Close()
             Dim attlogcount As Integer
 
             lvAttLog.Items.Clear()
@@ -265,7 +265,6 @@ Public Class Download
                     attlogcount = 0
                 End If
             Next
-            fs.Close()
 
             ' With no parsed lines, nothing is written and the status label is not updated.
             If lvAttLog.Items.Count = 0 Then Exit Sub

@@ -28,6 +28,7 @@ Public Class Download_User
                 Dim fstr As New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
                 dataReadFromPendrive = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
                 tempSize = Convert.ToInt32(fstr.Length)
+                fstr.Close()
                 ' user.dat holds fixed 72-byte records, so any other length is rejected before
                 ' parsing; 720 bytes gives 10 records, 730 bytes is refused.
                 If tempSize Mod 72 <> 0 Then
@@ -101,8 +102,6 @@ Public Class Download_User
                 ' The new-record count applies only to log downloads, so it is hidden here.
                 lblDownSts.Visible = False
 
-                fstr.Close()
-
             End If
         Catch ex As Exception
             ' The same enabled state is restored on error so the form is not left locked.
@@ -146,6 +145,7 @@ Public Class Download_User
                 Dim fstr As New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
                 dataReadFromPendrive = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
                 tmpInteger = Convert.ToInt32(fstr.Length)
+                fstr.Close()
 
                 lvSSRAttLog.Items.Clear()
                 Dim itemY As New ListViewItem
@@ -175,8 +175,6 @@ Public Class Download_User
                         size = 0
                     End If
                 Next
-
-                fstr.Close()
 
                 Dim logParams As New List(Of MySql.Data.MySqlClient.MySqlParameter)
                 For i As Integer = 1 To lvSSRAttLog.Items.Count - 1
