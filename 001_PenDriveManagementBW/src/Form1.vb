@@ -115,6 +115,7 @@ Partial Public Class Form1
             dgTerminal.Refresh()
             Return True
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 

@@ -168,6 +168,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
