@@ -18,24 +18,6 @@ Public Class CyraniaTests
     End Sub
 
     <Fact>
-    Public Sub DownloadReadsUploadedUsersAndSavesThemToCombo()
-        Dim file As String = NewFile("user.dat")
-        Dim frm As Form = DownloadedUpload("", "download", file)
-        Dim grid As DataGridView = Part(frm, "dgTerminal")
-        Assert.Equal({"1", "2"}, Column(grid, 0))
-        Assert.Equal({"Alice", "Bob"}, Column(grid, 1))
-        Assert.Equal({"11", "22"}, Column(grid, 5))
-
-        ' Bob, ticked alone, is updated; read again, Alice is inserted.
-        SaveTicked(frm, 1)
-        Assert.Equal({"1 Alice 11 1 0", "2 Bob 22 0 1"}, Rows("select rollno,empname,password,del,status from combo where rollno<3 order by rollno,del desc"))
-        Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
-        SaveTicked(frm, 0)
-        Assert.Equal({"1 Alice 11 1 0", "1 Alice 11 0 1", "2 Bob 22 0 1"}, Rows("select rollno,empname,password,del,status from combo where rollno<3 order by rollno,del desc"))
-        frm.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub FailedLogSaveIsShownOnTheStatusPanel()
         Dim file As String = AttLog("    9|2026-12-01 07:00:00|7|0|1|0", "    1|not a time|7|0|1|0")
         Dim frm As Form = Shown("download")
@@ -55,6 +37,26 @@ Public Class DownloadTests
 
     Public Sub New()
         Reset()
+    End Sub
+
+    <Theory>
+    <InlineData("bw", "bw download")>
+    <InlineData("", "download")>
+    Public Sub DownloadReadsUploadedUsersAndSavesThemToCombo(ByVal upload As String, ByVal download As String)
+        Dim file As String = NewFile("user.dat")
+        Dim frm As Form = DownloadedUpload(upload, download, file)
+        Dim grid As DataGridView = Part(frm, "dgTerminal")
+        Assert.Equal({"1", "2"}, Column(grid, 0))
+        Assert.Equal({"Alice", "Bob"}, Column(grid, 1))
+        Assert.Equal({"11", "22"}, Column(grid, 5))
+
+        ' Bob, ticked alone, is updated; read again, Alice is inserted.
+        SaveTicked(frm, 1)
+        Assert.Equal({"1 Alice 11 1 0", "2 Bob 22 0 1"}, Rows("select rollno,empname,password,del,status from combo where rollno<3 order by rollno,del desc"))
+        Assert.Empty(Answering(Sub() Handle(frm, "btDown_Click"), file))
+        SaveTicked(frm, 0)
+        Assert.Equal({"1 Alice 11 1 0", "1 Alice 11 0 1", "2 Bob 22 0 1"}, Rows("select rollno,empname,password,del,status from combo where rollno<3 order by rollno,del desc"))
+        frm.Dispose()
     End Sub
 
     <Theory>
