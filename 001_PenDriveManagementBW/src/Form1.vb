@@ -18,37 +18,36 @@ Partial Public Class Form1
                     Dim tempname As Byte() = New Byte(23) {}
 
                     Dim pwd As Byte() = New Byte(7) {}
-                    Dim temppass As Byte() = New Byte(23) {}
-                    Dim rpass As Byte() = New Byte(7) {}
-                    Dim tempcard As Byte() = New Byte(23) {}
-                    Dim privilege As Byte() = New Byte(7) {}
-                    Dim tempflid As Byte() = New Byte(23) {}
-                    Dim tempprivile As Byte() = New Byte(7) {}
+                    Dim tempno As Byte() = New Byte(23) {}
+                    Dim tempzone As Byte() = New Byte(7) {}
+                    Dim padname As Byte() = New Byte(23) {}
+                    Dim padpwd As Byte() = New Byte(7) {}
+                    Dim padno As Byte() = New Byte(23) {}
+                    Dim padzone As Byte() = New Byte(7) {}
                     tempname = Encoding.Default.GetBytes(dgTerminal(1, idx).Value)
                     pwd = Encoding.Default.GetBytes(dgTerminal(3, idx).Value)
-                    temppass = Encoding.Default.GetBytes(dgTerminal(0, idx).Value)
-                    rpass = Encoding.Default.GetBytes(0)
+                    tempno = Encoding.Default.GetBytes(dgTerminal(0, idx).Value)
+                    tempzone = Encoding.Default.GetBytes(0)
 
                     ' The copies pad each value with zero bytes to 24 or 8 bytes. A longer value
                     ' makes Array.Copy throw, which shows the message and stops the upload.
-                    Array.Copy(tempname, 0, tempcard, 0, tempname.Length)
-                    Array.Copy(pwd, 0, privilege, 0, pwd.Length)
-                    Array.Copy(temppass, 0, tempflid, 0, temppass.Length)
-                    Array.Copy(rpass, 0, tempprivile, 0, rpass.Length)
-                    Dim name As String = Encoding.Default.GetString(tempcard)
+                    Array.Copy(tempname, 0, padname, 0, tempname.Length)
+                    Array.Copy(pwd, 0, padpwd, 0, pwd.Length)
+                    Array.Copy(tempno, 0, padno, 0, tempno.Length)
+                    Array.Copy(tempzone, 0, padzone, 0, tempzone.Length)
 
-                    Dim item As New ListViewItem
+                    Dim item As ListViewItem
                     ' The sub-item positions must match the indices read in btnUserWrite_Click.
                     ' Positions 0 and 7 both carry the employee number.
-                    item = lvUser.Items.Add((Encoding.Default.GetString(tempflid)))
-                    item.SubItems.Add(Encoding.Default.GetString(tempcard))
+                    item = lvUser.Items.Add(Encoding.Default.GetString(padno))
+                    item.SubItems.Add(Encoding.Default.GetString(padname))
                     item.SubItems.Add("0")
                     item.SubItems.Add(0)
-                    item.SubItems.Add(Encoding.Default.GetString(privilege))
+                    item.SubItems.Add(Encoding.Default.GetString(padpwd))
 
                     item.SubItems.Add(1)
-                    item.SubItems.Add(Encoding.Default.GetString(tempprivile))
-                    item.SubItems.Add(Encoding.Default.GetString(tempflid))
+                    item.SubItems.Add(Encoding.Default.GetString(padzone))
+                    item.SubItems.Add(Encoding.Default.GetString(padno))
                 End If
             Next
             Return True
@@ -211,23 +210,22 @@ Partial Public Class Form1
         ' give 84 bytes at offsets 0, 28 and 56. With no user ticked the array is empty and an
         ' empty file is still written.
         ReDim filedata((count * 28) - 1)
-        Dim item As New ListViewItem
+        Dim item As ListViewItem
         If (SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             For Each item In lvUser.Items
                 ' Every sub-item read with Convert.ToInt32 must hold digits only. Anything else
                 ' throws, and this handler has no catch.
                 Dim uid As Integer = Convert.ToInt32(item.SubItems(0).Text.Trim)
                 Dim name As String = item.SubItems(1).Text.Trim
-                Dim privilege As Integer = Convert.ToInt32(item.SubItems(2).Text.Trim)
-                Dim pwd As Integer = Convert.ToInt32(item.SubItems(3).Text.Trim)
-                Dim card As String = item.SubItems(4).Text.Trim
+                Dim card As Integer = Convert.ToInt32(item.SubItems(2).Text.Trim)
+                Dim privilege As Integer = Convert.ToInt32(item.SubItems(3).Text.Trim)
+                Dim password As String = item.SubItems(4).Text.Trim
                 Dim group As Integer = Convert.ToInt32(item.SubItems(5).Text.Trim)
-                Dim time As String = item.SubItems(6).Text.Trim
-                Dim flid As Integer = Convert.ToInt32(item.SubItems(6).Text.Trim)
+                Dim timezones As Integer = Convert.ToInt32(item.SubItems(6).Text.Trim)
                 Dim puid As Integer = Convert.ToInt32(item.SubItems(7).Text.Trim)
-                Dim filedatart() As Byte = Nothing
-                tuser.SetUserInfoToDat(filedatart, puid, pwd, card, name, privilege, group, flid, uid)
-                Array.Copy(filedatart, 0, filedata, total, 28)
+                Dim record() As Byte = Nothing
+                tuser.SetUserInfoToDat(record, puid, privilege, password, name, card, group, timezones, uid)
+                Array.Copy(record, 0, filedata, total, 28)
                 total = total + 28
             Next
             System.IO.File.WriteAllBytes(SaveFileDialog1.FileName, filedata)
