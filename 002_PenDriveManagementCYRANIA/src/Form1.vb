@@ -23,45 +23,40 @@ Public Class Form1
                     ' These buffers are 66 and 8 bytes long. If an encoded value is longer,
                     ' Array.Copy throws, the Catch below shows the message and returns False, and
                     ' nothing is written.
-                    Dim strPin_old(65) As Byte
-                    Dim strPin(65) As Byte
-                    Dim strPin2_old(7) As Byte
-                    Dim strPin2(7) As Byte
+                    Dim bName_Pad(65) As Byte
+                    Dim bName(65) As Byte
+                    Dim bPassW_Pad(7) As Byte
+                    Dim bPassW(7) As Byte
 
-                    Dim strCardNo_old(65) As Byte
-                    Dim strCardNo(65) As Byte
-                    Dim strStuff_old(7) As Byte
-                    Dim strStuff(7) As Byte
+                    Dim bUserID_Pad(65) As Byte
+                    Dim bUserID(65) As Byte
+                    Dim bTimeZones_Pad(7) As Byte
+                    Dim bTimeZones(7) As Byte
 
                     ' Encoding.Default is the system ANSI code page, so the byte length depends on
                     ' the machine's locale. Column 1 is Name, 5 is Pass and 0 is Emp_No,
                     ' following the layout built in LoadUsr.
-                    strPin = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(1, iRow).Value)
-                    strPin2 = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(5, iRow).Value)
-                    strCardNo = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(0, iRow).Value)
-                    ' This copies nothing, so strStuff_old stays all zero bytes.
-                    strStuff = System.Text.Encoding.Default.GetBytes("")
+                    bName = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(1, iRow).Value)
+                    bPassW = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(5, iRow).Value)
+                    bUserID = System.Text.Encoding.Default.GetBytes(dgTerminal.Item(0, iRow).Value)
+                    ' This copies nothing, so bTimeZones_Pad stays all zero bytes.
+                    bTimeZones = System.Text.Encoding.Default.GetBytes("")
 
-                    Array.Copy(strPin, 0, strPin_old, 0, strPin.Length)
-                    Array.Copy(strPin2, 0, strPin2_old, 0, strPin2.Length)
-                    Array.Copy(strCardNo, 0, strCardNo_old, 0, strCardNo.Length)
-                    Array.Copy(strStuff, 0, strStuff_old, 0, strStuff.Length)
+                    Array.Copy(bName, 0, bName_Pad, 0, bName.Length)
+                    Array.Copy(bPassW, 0, bPassW_Pad, 0, bPassW.Length)
+                    Array.Copy(bUserID, 0, bUserID_Pad, 0, bUserID.Length)
+                    Array.Copy(bTimeZones, 0, bTimeZones_Pad, 0, bTimeZones.Length)
 
-                    Dim strUname_Card As String
-                    strUname_Card = System.Text.Encoding.Default.GetString(strPin_old)
-
-                    item = New ListViewItem
-
-                    item = lvSSRUser.Items.Add(System.Text.Encoding.Default.GetString(strCardNo_old))
-                    item.SubItems.Add(System.Text.Encoding.Default.GetString(strPin_old))
+                    item = lvSSRUser.Items.Add(System.Text.Encoding.Default.GetString(bUserID_Pad))
+                    item.SubItems.Add(System.Text.Encoding.Default.GetString(bName_Pad))
                     ' Sub-items 2, 3 and 5 are fixed values that btnSSR_UserWrite_Click reads back
-                    ' as nGrpNo, bEnable and nPrivil.
+                    ' as nCardNo, nPrivil and nGrpNo.
                     item.SubItems.Add("0")
                     item.SubItems.Add(0)
-                    item.SubItems.Add(System.Text.Encoding.Default.GetString(strPin2_old))
+                    item.SubItems.Add(System.Text.Encoding.Default.GetString(bPassW_Pad))
                     item.SubItems.Add(1)
-                    item.SubItems.Add(System.Text.Encoding.Default.GetString(strStuff_old))
-                    item.SubItems.Add(System.Text.Encoding.Default.GetString(strCardNo_old))
+                    item.SubItems.Add(System.Text.Encoding.Default.GetString(bTimeZones_Pad))
+                    item.SubItems.Add(System.Text.Encoding.Default.GetString(bUserID_Pad))
 
                 End If
             Next
@@ -87,16 +82,16 @@ Public Class Form1
             Dim nAll_Offset As Integer = 0
             For Each item As ListViewItem In lvSSRUser.Items
                 ' These sub-item indexes must match the order in which LoadList adds them.
-                Dim strName As String = item.SubItems(0).Text.Trim
-                Dim strCardNo As String = item.SubItems(1).Text.Trim
-                Dim nGrpNo As Integer = Convert.ToInt32(item.SubItems(2).Text.Trim)
-                Dim bEnable As Integer = Convert.ToInt32(item.SubItems(3).Text.Trim)
+                Dim strUserID As String = item.SubItems(0).Text.Trim
+                Dim strName As String = item.SubItems(1).Text.Trim
+                Dim nCardNo As Integer = Convert.ToInt32(item.SubItems(2).Text.Trim)
+                Dim nPrivil As Integer = Convert.ToInt32(item.SubItems(3).Text.Trim)
                 Dim strPassW As String = item.SubItems(4).Text.Trim
-                Dim nPrivil As Integer = Convert.ToInt32(item.SubItems(5).Text.Trim)
-                Dim sUserAD As String = item.SubItems(6).Text.Trim
-                Dim nPin2 As Integer = Convert.ToInt32(item.SubItems(7).Text.Trim)
+                Dim nGrpNo As Integer = Convert.ToInt32(item.SubItems(5).Text.Trim)
+                Dim sTimeZones As String = item.SubItems(6).Text.Trim
+                Dim nPin As Integer = Convert.ToInt32(item.SubItems(7).Text.Trim)
                 Dim bUserData(71) As Byte
-                oUserStorage.SetSSRUserInfoToDat(bUserData, nPin2, bEnable, strPassW, strCardNo, nGrpNo, nPrivil, sUserAD, strName)
+                oUserStorage.SetSSRUserInfoToDat(bUserData, nPin, nPrivil, strPassW, strName, nCardNo, nGrpNo, sTimeZones, strUserID)
                 Array.Copy(bUserData, 0, bAll_UserData, nAll_Offset, 72)
                 bUserData = Nothing
                 nAll_Offset += 72
