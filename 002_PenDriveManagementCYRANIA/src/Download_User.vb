@@ -5,17 +5,16 @@ Public Class Download_User
         Try
             Dim dataReadFromPendrive() As Byte
             Dim byteSSRDat() As Byte
-            Dim dwEnrollNumber, dwPrivilege, dwInfo1, dwInfo2 As Integer
-            Dim sName, sPassword, sGroup, sUserID As String
-            Dim tempOffset, tempSize As Integer
-            Dim tmpCount As Integer
+            Dim dwGroup, dwPIN, dwPrivilege, dwCard As Integer
+            Dim sName, sPassword, sTimeZones, sUserID As String
+            Dim userCount, tempSize As Integer
 
 
             Dim uDisk As New StructsCYRANIA.UDisk
 
             sName = ""
             sPassword = ""
-            sGroup = ""
+            sTimeZones = ""
             sUserID = ""
 
             'listview data for storing all records
@@ -35,10 +34,10 @@ Public Class Download_User
                     MsgBox("Data Error!Please check whether you have chosen the right file!", MsgBoxStyle.Exclamation, "Error")
                     Return
                 End If
-                tempOffset = tempSize \ 72
-                Dim itemx As New ListViewItem
+                userCount = tempSize \ 72
+                Dim itemx As ListViewItem
 
-                For i As Integer = 0 To tempOffset - 1
+                For i As Integer = 0 To userCount - 1
                     ' Record i is copied from offset i * 72, so record 3 starts at byte 216 and
                     ' ends at byte 287.
                     ReDim byteSSRDat(71)
@@ -46,18 +45,18 @@ Public Class Download_User
                         byteSSRDat(j) = dataReadFromPendrive(i * 72 + j)
 
                     Next
-                    uDisk.GetSSRUserInfoFromDat(byteSSRDat, dwPrivilege, dwInfo1, sPassword, sName, dwInfo2, dwEnrollNumber, sGroup, sUserID)
+                    uDisk.GetSSRUserInfoFromDat(byteSSRDat, dwPIN, dwPrivilege, sPassword, sName, dwCard, dwGroup, sTimeZones, sUserID)
 
                     'to display downloaded data in the listview
 
                     itemx = lvSSRUser.Items.Add(sUserID)
                     itemx.SubItems.Add(sName)
-                    itemx.SubItems.Add(dwInfo2.ToString)
-                    itemx.SubItems.Add(dwInfo1.ToString)
-                    itemx.SubItems.Add(sPassword)
-                    itemx.SubItems.Add(dwEnrollNumber.ToString)
-                    itemx.SubItems.Add(sGroup.ToString)
+                    itemx.SubItems.Add(dwCard.ToString)
                     itemx.SubItems.Add(dwPrivilege.ToString)
+                    itemx.SubItems.Add(sPassword)
+                    itemx.SubItems.Add(dwGroup.ToString)
+                    itemx.SubItems.Add(sTimeZones)
+                    itemx.SubItems.Add(dwPIN.ToString)
 
                     'to display downloaded data in the datagrid 'dgTerminal'
 
@@ -77,7 +76,7 @@ Public Class Download_User
                         .Item(3, .RowCount - 1).Value = 0
 
                         'assign privilege
-                        .Item(4, .RowCount - 1).Value = dwInfo1
+                        .Item(4, .RowCount - 1).Value = dwPrivilege
 
                         'assign password
                         .Item(5, .RowCount - 1).Value = IIf(sPassword <> "", sPassword, "")
@@ -122,7 +121,7 @@ Public Class Download_User
             Dim uDisk As New StructsCYRANIA.UDisk
             lblDownSts.Visible = False
             Dim dataReadFromPendrive() As Byte
-            Dim tmpInteger As Integer
+            Dim fileLength As Integer
             Dim tmpCnt As Integer
             Dim size, pos As Integer
             Dim byteTmpDat() As Byte
@@ -144,15 +143,15 @@ Public Class Download_User
 
                 Dim fstr As New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
                 dataReadFromPendrive = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
-                tmpInteger = Convert.ToInt32(fstr.Length)
+                fileLength = Convert.ToInt32(fstr.Length)
                 fstr.Close()
 
                 lvSSRAttLog.Items.Clear()
-                Dim itemY As New ListViewItem
+                Dim itemY As ListViewItem
                 pos = 0
                 ' Stopping at length - 2 keeps i + 1 inside the buffer when testing for the CR LF
                 ' pair.
-                For i As Integer = 0 To tmpInteger - 2
+                For i As Integer = 0 To fileLength - 2
                     If ((dataReadFromPendrive(i) = &HD) And (dataReadFromPendrive(i + 1) = &HA)) Then
 
                         ' A line runs from pos through the LF. If the first CR is at index 30,
@@ -270,15 +269,15 @@ SendBatch:
     ''' </summary>
     Private Function DownCal(ByVal _devId As Integer, ByVal _dType As Integer, ByRef _tOut As Integer) As Boolean
         Try
-            Dim _overIn(2) As MySql.Data.MySqlClient.MySqlParameter
-            _overIn(0) = New MySql.Data.MySqlClient.MySqlParameter("vDevID", MySql.Data.MySqlClient.MySqlDbType.Int32)
-            _overIn(0).Value = _devId
-            _overIn(1) = New MySql.Data.MySqlClient.MySqlParameter("DType", MySql.Data.MySqlClient.MySqlDbType.Int32)
-            _overIn(1).Value = _dType
-            _overIn(2) = New MySql.Data.MySqlClient.MySqlParameter("tOut", MySql.Data.MySqlClient.MySqlDbType.VarChar, 15)
-            _overIn(2).Direction = ParameterDirection.Output
+            Dim param(2) As MySql.Data.MySqlClient.MySqlParameter
+            param(0) = New MySql.Data.MySqlClient.MySqlParameter("vDevID", MySql.Data.MySqlClient.MySqlDbType.Int32)
+            param(0).Value = _devId
+            param(1) = New MySql.Data.MySqlClient.MySqlParameter("DType", MySql.Data.MySqlClient.MySqlDbType.Int32)
+            param(1).Value = _dType
+            param(2) = New MySql.Data.MySqlClient.MySqlParameter("tOut", MySql.Data.MySqlClient.MySqlDbType.VarChar, 15)
+            param(2).Direction = ParameterDirection.Output
 
-            If Sql_Con.ExecuteQuery("spDownCalc", Interop.TimeMachine.Data.SqlType.StoredProcedure, _overIn, Sql) Then
+            If Sql_Con.ExecuteQuery("spDownCalc", Interop.TimeMachine.Data.SqlType.StoredProcedure, param, Sql) Then
                 ' tOut is text of up to 15 characters; Val takes its leading number, so text
                 ' without digits gives 0.
                 _tOut = Val(Sql.Parameters("tOut").Value)
@@ -354,8 +353,6 @@ SendBatch:
                    dgTerminal.Item(4, ii).Value = True Or _
                    dgTerminal.Item(6, ii).Value = True Then
 
-                    Dim fval As String = ""
-                    Dim lval As String = ""
                     ' Only live rows count as existing (del = 0 and rec <> 1). A match is updated;
                     ' otherwise a new row is inserted with status 1.
                     _TQry = "Select id from combo where rollno=@rollno" & _
@@ -393,7 +390,7 @@ SendBatch:
                                                         ",@privilege,1" & ")"
                             Dim insParams() As MySql.Data.MySqlClient.MySqlParameter = { _
                                 New MySql.Data.MySqlClient.MySqlParameter("@rollno", dgTerminal.Item(0, ii).Value), _
-                                New MySql.Data.MySqlClient.MySqlParameter("@empname", dgTerminal.Item(1, ii).Value & lval), _
+                                New MySql.Data.MySqlClient.MySqlParameter("@empname", dgTerminal.Item(1, ii).Value & ""), _
                                 New MySql.Data.MySqlClient.MySqlParameter("@password", dgTerminal.Item(5, ii).Value & ""), _
                                 New MySql.Data.MySqlClient.MySqlParameter("@privilege", dgTerminal.Item(4, ii).Value)}
                             If Not Sql_Con.ExecuteQuery(_TQry, , insParams) Then
