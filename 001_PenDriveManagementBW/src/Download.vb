@@ -45,10 +45,6 @@ Public Class Download
                 ' Inserts and updates below run only when the select checkbox (column 2) is
                 ' ticked.
                 If dgTerminal(2, i).Value = True Or dgTerminal(4, i).Value = True Or dgTerminal(6, i).Value = True Then
-                    Dim paramPass, paramPIN As String
-                    paramPass = ""
-                    paramPIN = ""
-
                     ' The existence check and the update use the same del and rec filter, so only
                     ' rows this check finds are updated. Otherwise a new row is inserted.
                     _TQry = "Select id from combo where rollno=@rollno and del=0 and rec <> 1"
@@ -84,7 +80,7 @@ Public Class Download
                             _TQry = "insert into combo (rollno,empname,password,privilege,status) values (@rollno,@empname,@password,@privilege,1)"
                             Dim insParams() As MySql.Data.MySqlClient.MySqlParameter = {
                                 New MySql.Data.MySqlClient.MySqlParameter("@rollno", dgTerminal(0, i).Value),
-                                New MySql.Data.MySqlClient.MySqlParameter("@empname", dgTerminal(1, i).Value & paramPIN),
+                                New MySql.Data.MySqlClient.MySqlParameter("@empname", dgTerminal(1, i).Value & ""),
                                 New MySql.Data.MySqlClient.MySqlParameter("@password", dgTerminal(5, i).Value),
                                 New MySql.Data.MySqlClient.MySqlParameter("@privilege", dgTerminal(4, i).Value)}
 
@@ -155,7 +151,7 @@ Public Class Download
                 Else
                     Dim usercount As Integer = filelen \ 28
                     Dim i As Integer
-                    Dim itm As New ListViewItem
+                    Dim itm As ListViewItem
                     For j As Integer = 0 To usercount - 1
                         Dim usbuffer(27) As Byte
                         For i = 0 To 27
@@ -238,22 +234,22 @@ Public Class Download
             Dim filedata As Byte() = System.IO.File.ReadAllBytes(OpenFileDialog1.FileName)
             Dim filelen As Integer = Convert.ToInt32(fs.Length)
             fs.Close()
-            Dim attlogcount As Integer
+            Dim linelength As Integer
 
             lvAttLog.Items.Clear()
             Dim i As Integer
-            Dim itm As New ListViewItem
+            Dim itm As ListViewItem
             i = 0
             ' Log lines end in CR LF (13, 10). Each slice runs from the current start i through
             ' the LF, so it includes the line break. Example: with i = 0 and CR at 40, LF at 41,
-            ' attlogcount is 42 and the next line starts at 42. Bytes after the last CR LF are
+            ' linelength is 42 and the next line starts at 42. Bytes after the last CR LF are
             ' never parsed.
             For tmpCnt = 0 To filelen - 2
                 If filedata(tmpCnt) = 13 And filedata(tmpCnt + 1) = 10 Then
-                    attlogcount = tmpCnt + 1 + 1 - i
-                    Dim buffer(attlogcount - 1) As Byte
-                    Array.Copy(filedata, i, buffer, 0, attlogcount)
-                    attlog.GetAttLogFromDat(buffer, attlogcount, PIN, Time, DevID, Status, Verified, WorkCode)
+                    linelength = tmpCnt + 1 + 1 - i
+                    Dim buffer(linelength - 1) As Byte
+                    Array.Copy(filedata, i, buffer, 0, linelength)
+                    attlog.GetAttLogFromDat(buffer, linelength, PIN, Time, DevID, Status, Verified, WorkCode)
                     itm = lvAttLog.Items.Add(PIN)
                     itm.SubItems.Add(Time)
                     itm.SubItems.Add(DevID)
@@ -261,8 +257,8 @@ Public Class Download
                     itm.SubItems.Add(Verified)
                     itm.SubItems.Add(WorkCode)
                     buffer = Nothing
-                    i = i + attlogcount
-                    attlogcount = 0
+                    i = i + linelength
+                    linelength = 0
                 End If
             Next
 
