@@ -85,8 +85,8 @@ Public Class DBServer
                 Exit Sub
             End If
 
-            My.Settings.SERVER = Trim(tbServerName.Text.Trim)
-            My.Settings.DB = Trim(tbDatabase.Text.Trim)
+            My.Settings.SERVER = tbServerName.Text.Trim
+            My.Settings.DB = tbDatabase.Text.Trim
 
             If ConnectDatabase() Then
 
